@@ -1,0 +1,65 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panConnection As System.Windows.Forms.Panel
+    Friend WithEvents panSettings As System.Windows.Forms.Panel
+    Friend WithEvents cmdExit As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents menuConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSensors As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSystem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents panSetup As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdDisconnect As System.Windows.Forms.Button
+    Friend WithEvents cmbBaud As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdConnect As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents txtConInfo As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
+    Friend WithEvents DateiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtrasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BearbeitenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConnectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SensorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SystemToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuPasswordService As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents labPrintSpeed As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents numPrintPosition As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbPrintSpeed As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cmbPrintDensity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTransportSpeed As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmdSpeichernSetup As System.Windows.Forms.Button
+    Friend WithEvents radPrintKeyNo As System.Windows.Forms.RadioButton
+    Friend WithEvents radPrintKeyYes As System.Windows.Forms.RadioButton
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents radEjectDirBackside As System.Windows.Forms.RadioButton
+    Friend WithEvents radEjectDirFrontside As System.Windows.Forms.RadioButton
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents panEjectDirection As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents cmdDefSettings As System.Windows.Forms.Button
+
+End Class
