@@ -81,6 +81,7 @@ Partial Public Class Form1
 
 
         ' find available serial ports
+        noEvent = True
         Try
             ' GetPortNames returns an empty array when no port exists, so myPort(0) throws and the
             ' Catch ends the application instead of leaving an empty port list.

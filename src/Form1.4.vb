@@ -85,26 +85,7 @@ Partial Public Class Form1
             SettingsToolStripMenuItem.Enabled = True
             ParameterUploadToolStripMenuItem.Enabled = True
 
-            ' Service rights unlock Setup, Sensors and Test; admin rights also unlock System. Both
-            ' flags are checked on their own, so either or both may apply.
-            If boPasswordService = True Then
-                menuSetup.Enabled = True
-                menuSensors.Enabled = True
-                menuTest.Enabled = True
-                SetupToolStripMenuItem.Enabled = True
-                SensorsToolStripMenuItem.Enabled = True
-                TestToolStripMenuItem.Enabled = True
-            End If
-            If boPasswordAdmin = True Then
-                menuSetup.Enabled = True
-                menuSensors.Enabled = True
-                menuTest.Enabled = True
-                menuSystem.Enabled = True
-                SetupToolStripMenuItem.Enabled = True
-                SensorsToolStripMenuItem.Enabled = True
-                TestToolStripMenuItem.Enabled = True
-                SystemToolStripMenuItem.Enabled = True
-            End If
+            UnlockPasswordMenus()
 
             '######### read firmware version   
             txtConInfo.Text = SendCommand(vbEsc & "!v" & vbCr, txtConInfo)

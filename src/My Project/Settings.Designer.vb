@@ -1,0 +1,77 @@
+Option Strict On
+Option Explicit On
+
+Namespace My
+
+    'The user settings (port, baud rate, protocol folder) and the application settings (passwords).
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+                Return defaultInstance
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property dynComPort() As String
+            Get
+                Return CType(Me("dynComPort"), String)
+            End Get
+            Set(value As String)
+                Me("dynComPort") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("19200")> _
+        Public Property dynBaudrate() As String
+            Get
+                Return CType(Me("dynBaudrate"), String)
+            End Get
+            Set(value As String)
+                Me("dynBaudrate") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property dynPfad() As String
+            Get
+                Return CType(Me("dynPfad"), String)
+            End Get
+            Set(value As String)
+                Me("dynPfad") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("service")> _
+        Public ReadOnly Property PasswordService() As String
+            Get
+                Return CType(Me("PasswordService"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("admin")> _
+        Public ReadOnly Property PasswordAdmin() As String
+            Get
+                Return CType(Me("PasswordAdmin"), String)
+            End Get
+        End Property
+    End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.ShieldControl.My.MySettings
+            Get
+                Return Global.ShieldControl.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

@@ -1,0 +1,20 @@
+#!/bin/bash
+# Builds ShieldControl and its tests and runs them under Xvfb against the stand-ins: the printer on
+# /dev/ttyUSB9, a silent port on /dev/ttyUSB8, the update server on FTP; settings in a temporary folder.
+RUN=/tmp/shieldcontrol-test
+source "$(dirname "$0")/scripts/common.sh"
+build || exit 1
+dotnet build "$ROOT/tests/ShieldControl.Tests" -nologo -v q > "$RUN/build.log" || { grep error "$RUN/build.log"; exit 1; }
+mono_config
+trap 'kill $PIDS 2>/dev/null' EXIT
+export XDG_DATA_HOME=$(mktemp -d)
+start_device /dev/ttyUSB9
+socat pty,raw,echo=0,link=/dev/ttyUSB8 SYSTEM:"cat > /dev/null" &
+PIDS="$PIDS $!"
+start_ftp
+export SHIELD_PORT=/dev/ttyUSB9 SILENT_PORT=/dev/ttyUSB8 SHIELD_STATE=$RUN/device.state FTP_ROOT=$RUN/ftp
+xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+    "$ROOT/tests/ShieldControl.Tests/bin/Debug/net48/ShieldControl.Tests.dll" -xml "$RUN/results.xml" -noappdomain "$@"
+rc=$?
+sed -n 's/.*<assembly [^>]* passed="\([0-9]*\)" failed="\([0-9]*\)".*/\1 passed, \2 failed/p' "$RUN/results.xml"
+exit $rc

@@ -1,0 +1,55 @@
+Imports ShieldControl
+Imports Xunit
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartListsPortsAndRestoresSavedPortAndBaudRate()
+        Run(Sub()
+                Assert.True(Main.Visible)
+                Assert.Contains(DevicePort, Main.cmbCOM.Items.Cast(Of String))
+                Assert.Equal(DevicePort, Main.cmbCOM.Text)
+                Assert.Equal("38400", Main.cmbBaud.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingPortAndBaudRateIsSaved()
+        Run(Sub()
+                If Main.SerialPort1.IsOpen Then Main.cmdDisconnect.PerformClick()
+                Main.cmbBaud.SelectedItem = "57600"
+                Main.cmbCOM.SelectedItem = SilentPort
+            End Sub)
+        ' saved on exit (SaveMySettingsOnExit), read at the next start
+        ShieldControl.My.Settings.Save()
+        ShieldControl.My.Settings.Reload()
+        Assert.Equal("57600", ShieldControl.My.Settings.dynBaudrate)
+        Assert.Equal(SilentPort, ShieldControl.My.Settings.dynComPort)
+    End Sub
+
+    <Fact>
+    Public Sub PasswordsSetTheirFlagOnlyWhenRight()
+        Run(Sub()
+                Main.boPasswordService = False
+                Main.boPasswordAdmin = False
+                For Each dialog As Form2_PW In {Forms.Form2_PW, Forms.Form3_PW}
+                    dialog.Show()
+                    dialog.txtPassword.Text = "wrong"
+                    dialog.cmdOK.PerformClick()
+                    Assert.Equal("+++ wrong password +++", dialog.labMessage.Text)
+                    dialog.txtPassword.Text = ""
+                    dialog.cmdOK.PerformClick()
+                    Assert.True(dialog.Visible)
+                Next
+                Assert.False(Main.boPasswordService Or Main.boPasswordAdmin)
+                Forms.Form2_PW.txtPassword.Text = "service"
+                Forms.Form2_PW.cmdOK.PerformClick()
+                Assert.True(Main.boPasswordService)
+                Assert.False(Main.boPasswordAdmin)
+                Forms.Form3_PW.txtPassword.Text = "admin"
+                Forms.Form3_PW.cmdOK.PerformClick()
+                Assert.True(Main.boPasswordAdmin)
+            End Sub)
+    End Sub
+
+End Class
