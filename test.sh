@@ -16,5 +16,5 @@ export SHIELD_PORT=/dev/ttyUSB9 SILENT_PORT=/dev/ttyUSB8 SHIELD_STATE=$RUN/devic
 xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     "$ROOT/tests/ShieldControl.Tests/bin/Debug/net48/ShieldControl.Tests.dll" -xml "$RUN/results.xml" -noappdomain "$@"
 rc=$?
-sed -n 's/.*<assembly [^>]* passed="\([0-9]*\)" failed="\([0-9]*\)".*/\1 passed, \2 failed/p' "$RUN/results.xml"
+printf "%s\n" "$(sed -n 's/.*<assembly [^>]* passed="\([0-9]*\)" failed="\([0-9]*\)".*/\1 passed, \2 failed/p' "$RUN/results.xml")"
 exit $rc

@@ -205,7 +205,7 @@ Module Program
             lines.Add("stored " & pair.Key & "=" & pair.Value)
         Next
         File.WriteAllLines(stateFile & ".tmp", lines)
-        File.Copy(stateFile & ".tmp", stateFile, True)
+        If File.Exists(stateFile) Then File.Replace(stateFile & ".tmp", stateFile, Nothing) Else File.Move(stateFile & ".tmp", stateFile)
     End Sub
 
 End Module

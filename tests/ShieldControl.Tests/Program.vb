@@ -17,6 +17,8 @@ Friend Module Program
     Public ReadOnly SilentPort As String = Environment.GetEnvironmentVariable("SILENT_PORT")
     Public ReadOnly Answered As New List(Of String)
     Private form As Form1
+    ''' <summary>Port, baud rate and port list as the start left them.</summary>
+    Public Loaded() As String
 
     Public ReadOnly Property Main As Form1
         Get
@@ -35,6 +37,7 @@ Friend Module Program
                                  ShieldControl.My.Settings.Reload()
                                  form = ShieldControl.My.MyProject.Forms.Form1
                                  form.Show()
+                                 Loaded = {form.cmbCOM.Text, form.cmbBaud.Text, String.Join(" ", form.cmbCOM.Items.Cast(Of String))}
                                  Dim timer As New System.Windows.Forms.Timer With {.Interval = 300}
                                  AddHandler timer.Tick, AddressOf AnswerDialogs
                                  timer.Start()
@@ -92,6 +95,8 @@ Friend Module Program
     ''' </summary>
     Public Sub Connect(Optional service As Boolean = True, Optional admin As Boolean = True, Optional port As String = Nothing)
         Run(Sub()
+                ' Connect and Disconnect are on the Connection page
+                Main.SelectMenu("Connection")
                 If Main.SerialPort1.IsOpen Then
                     Main.cmdSpeichernSetup.Enabled = False
                     Main.cmdDisconnect.PerformClick()
@@ -125,7 +130,7 @@ Friend Module Program
                     .Where(Function(l) l.StartsWith(key & "=")).Select(Function(l) l.Substring(key.Length + 1)).FirstOrDefault()
             Catch ex As IOException
             End Try
-            If expected Is Nothing Or value = expected Then Exit For
+            If value IsNot Nothing And (expected Is Nothing Or value = expected) Then Exit For
             Thread.Sleep(100)
         Next
         Return value

@@ -5,12 +5,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartListsPortsAndRestoresSavedPortAndBaudRate()
-        Run(Sub()
-                Assert.True(Main.Visible)
-                Assert.Contains(DevicePort, Main.cmbCOM.Items.Cast(Of String))
-                Assert.Equal(DevicePort, Main.cmbCOM.Text)
-                Assert.Equal("38400", Main.cmbBaud.Text)
-            End Sub)
+        Assert.True(Run(Function() Main.Visible))
+        Assert.Contains(DevicePort, Loaded(2).Split(" "c))
+        Assert.Equal(DevicePort, Loaded(0))
+        Assert.Equal("38400", Loaded(1))
     End Sub
 
     <Fact>
