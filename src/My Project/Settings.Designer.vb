@@ -9,8 +9,19 @@ Namespace My
 
         Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
 
+        'My.Application saves the settings at its shutdown (SaveMySettingsOnExit).
+        Private Shared addedHandler As Boolean
+
+        Private Shared Sub AutoSaveSettings(sender As Global.System.Object, e As Global.System.EventArgs)
+            If My.Application.SaveMySettingsOnExit Then My.Settings.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
+                If Not addedHandler Then
+                    addedHandler = True
+                    AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                End If
                 Return defaultInstance
             End Get
         End Property

@@ -18,8 +18,11 @@ Public Class StartTests
                 Main.cmbBaud.SelectedItem = "57600"
                 Main.cmbCOM.SelectedItem = SilentPort
             End Sub)
-        ' saved on exit (SaveMySettingsOnExit), read at the next start
-        ShieldControl.My.Settings.Save()
+        ' saved at the program's shutdown, read at the next start
+        Run(Sub()
+                Dim application As Object = ShieldControl.My.MyProject.Application
+                application.GetType().GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(application, Nothing)
+            End Sub)
         ShieldControl.My.Settings.Reload()
         Assert.Equal("57600", ShieldControl.My.Settings.dynBaudrate)
         Assert.Equal(SilentPort, ShieldControl.My.Settings.dynComPort)
