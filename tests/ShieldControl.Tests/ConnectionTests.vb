@@ -28,6 +28,16 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
+    Public Sub ConnectToOtherDeviceSaysInvalidDevice()
+        Dim echoPort As String = Environment.GetEnvironmentVariable("ECHO_PORT")
+        Connect(port:=echoPort)
+        Run(Sub()
+                Assert.Equal(echoPort & ": invalid device", Main.labMessage.Text)
+                Assert.False(Main.SerialPort1.IsOpen)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DisconnectWithUnsavedSetupAsksFirst()
         Connect()
         Open(Main.menuSetup)
