@@ -26,6 +26,15 @@ Namespace My
             End Get
         End Property
 
+        'Every user setting is saved with its value: one that still holds its default is given it
+        'again, which marks it as set (else Mono writes it with no value).
+        Public Overrides Sub Save()
+            For Each value As Global.System.Configuration.SettingsPropertyValue In Me.PropertyValues
+                If value.Property.Attributes.ContainsKey(GetType(Global.System.Configuration.UserScopedSettingAttribute)) Then value.PropertyValue = value.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property dynComPort() As String

@@ -19,13 +19,30 @@ Public Class StartTests
                 Main.cmbCOM.SelectedItem = SilentPort
             End Sub)
         ' saved at the program's shutdown, read at the next start
-        Run(Sub()
-                Dim application As Object = ShieldControl.My.MyProject.Application
-                application.GetType().GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(application, Nothing)
-            End Sub)
+        Run(AddressOf ShutDown)
         ShieldControl.My.Settings.Reload()
         Assert.Equal("57600", ShieldControl.My.Settings.dynBaudrate)
         Assert.Equal(SilentPort, ShieldControl.My.Settings.dynComPort)
+    End Sub
+
+    <Fact>
+    Public Sub BaudRateNeverChosenIsSavedWithItsDefault()
+        Run(Sub()
+                ' settings as a first start finds them: no settings file (test.sh gives a folder of its own)
+                For Each file In IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", IO.SearchOption.AllDirectories)
+                    If IO.File.ReadAllText(file).Contains("ShieldControl.My.MySettings") Then IO.File.Delete(file)
+                Next
+                ShieldControl.My.Settings.Reload()
+                Assert.Equal("19200", ShieldControl.My.Settings.dynBaudrate) ' read as the start does
+                ShutDown()
+            End Sub)
+        ShieldControl.My.Settings.Reload()
+        Assert.Equal("19200", ShieldControl.My.Settings.dynBaudrate)
+    End Sub
+
+    Private Sub ShutDown()
+        Dim application As Object = ShieldControl.My.MyProject.Application
+        application.GetType().GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(application, Nothing)
     End Sub
 
     <Fact>
