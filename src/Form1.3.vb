@@ -91,6 +91,9 @@ Partial Public Class Form1
             cmbBaud.Text = CStr(19200)
             ' The saved port and baud rate override the defaults set just above. The defaults stay
             ' only if these assignments are never reached.
+            ' No item stays selected for a saved port that is not in the list, so that the user can
+            ' still choose the first one.
+            cmbCOM.SelectedIndex = -1
             cmbCOM.Text = My.Settings.dynComPort
             cmbBaud.Text = My.Settings.dynBaudrate
         Catch ex As Exception

@@ -40,6 +40,19 @@ Public Class StartTests
         Assert.Equal("19200", ShieldControl.My.Settings.dynBaudrate)
     End Sub
 
+    <Fact>
+    Public Sub FirstPortCanBeChosenWhenNoneWasSaved()
+        Run(Sub()
+                If Main.SerialPort1.IsOpen Then Main.cmdDisconnect.PerformClick()
+                ' the start again, from settings where no port was ever chosen
+                ShieldControl.My.Settings.dynComPort = ""
+                Main.cmbCOM.Items.Clear()
+                Main.GetType().GetMethod("OnLoad", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {EventArgs.Empty})
+                Main.cmbCOM.SelectedIndex = 0
+                Assert.Equal(Main.cmbCOM.Items(0), Main.cmbCOM.Text)
+            End Sub)
+    End Sub
+
     Private Sub ShutDown()
         Dim application As Object = ShieldControl.My.MyProject.Application
         application.GetType().GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(application, Nothing)
