@@ -43,6 +43,7 @@ Public Class StartTests
     <Fact>
     Public Sub FirstPortCanBeChosenWhenNoneWasSaved()
         Run(Sub()
+                Main.SelectMenu("Connection")
                 If Main.SerialPort1.IsOpen Then Main.cmdDisconnect.PerformClick()
                 ' the start again, from settings where no port was ever chosen
                 ShieldControl.My.Settings.dynComPort = ""
