@@ -147,7 +147,7 @@ Partial Public Class Form1
         ' An enabled save button is the only marker for settings not yet written to the EEPROM.
         If cmdSpeichernSetup.Enabled = True Then
             ' Only Cancel aborts. OK goes on to reset the device and exit without saving.
-            iAuswahl = MsgBox("Data were not stored in EEPROM!", vbQuestion + vbOKCancel + vbCritical, "Info")
+            iAuswahl = MsgBox("Data were not stored in EEPROM!", vbOKCancel + vbExclamation, "Info")
             If iAuswahl = vbCancel Then Exit Sub
         End If
 

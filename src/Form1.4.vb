@@ -123,11 +123,12 @@ Partial Public Class Form1
                 My.Computer.Network.Ping("www.updates.example")
                 Dim URL As String = "ftp://updates.example/winControl/ShieldControl/VersionNew.txt"
                 Dim ftpDirClient As System.Net.WebClient = New System.Net.WebClient
-                ftpDirClient.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+                ftpDirClient.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
                 Dim sFilename As String
                 Dim sBuffer As String
                 Dim s As New IO.StreamReader(ftpDirClient.OpenRead(URL))
                 sBuffer = s.ReadToEnd
+                s.Close()
                 ' The first 19 characters of the remote file are compared with the name of the
                 ' running application. Any difference, not only a higher version, shows the hint.
                 sFilename = Mid(sBuffer, 1, 19)
@@ -145,11 +146,12 @@ Partial Public Class Form1
                     My.Computer.Network.Ping("www.updates.example")
                     Dim URL As String = "ftp://updates.example/winControl/ShieldControl/SHIELD/VersionNew.txt"
                     Dim ftpDirClient As System.Net.WebClient = New System.Net.WebClient
-                    ftpDirClient.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+                    ftpDirClient.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
                     Dim sFirmware As String
                     Dim sBuffer As String
                     Dim s As New IO.StreamReader(ftpDirClient.OpenRead(URL))
                     sBuffer = s.ReadToEnd
+                    s.Close()
                     ' The first 16 characters of the remote file are compared with the version
                     ' text read from the device. Any difference is reported as a new version; no
                     ' version ordering is done.
@@ -408,9 +410,9 @@ Line1:
             If chkTKoff.Checked = True Then
                 ' The check boxes only send the new state; unlike the lists and radio buttons,
                 ' they do not call Speichern.
-                SendCommand(vbEsc & "k008;" & "1" & vbCr, chkSkip)
+                SendCommand(vbEsc & "k008;" & "1" & vbCr, chkTKoff)
             Else
-                SendCommand(vbEsc & "k008;" & "0" & vbCr, chkSkip)
+                SendCommand(vbEsc & "k008;" & "0" & vbCr, chkTKoff)
             End If
         End If
     End Sub
@@ -426,9 +428,9 @@ Line1:
     Private Sub chkStpCtr_CheckedChanged(sender As Object, e As EventArgs) Handles chkStpCtr.CheckedChanged
         If noEvent = False Then
             If chkStpCtr.Checked = True Then
-                SendCommand(vbEsc & "k800;" & "1" & vbCr, chkSkip)
+                SendCommand(vbEsc & "k800;" & "1" & vbCr, chkStpCtr)
             Else
-                SendCommand(vbEsc & "k800;" & "0" & vbCr, chkSkip)
+                SendCommand(vbEsc & "k800;" & "0" & vbCr, chkStpCtr)
             End If
         End If
     End Sub
@@ -630,21 +632,19 @@ Line1:
         sUrefSensor2 = SendCommand(vbEsc & "yS2" & vbCr, numUrefTSensor2)
         sSensorStatus = SendCommand(vbEsc & "y96" & vbCr, RadioButton1)
 
-        ' A missing reply leaves sUrefTSensor1 and sUrefRSensor1 as they were before.
+        ' A missing reply gives the default "2500;0000", which is split like a reply.
         If sUrefSensor1 = "?" Then
             sUrefSensor1 = 2500 & ";0000"
-        Else
-            ' The reply is expected as four characters, a separator, then four characters, e.g.
-            ' "2500;0123" gives T = "2500" and R = "0123". A shorter reply makes Substring throw.
-            sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
-            sUrefRSensor1 = sUrefSensor1.Substring(5, 4)
         End If
+        ' The reply is expected as four characters, a separator, then four characters, e.g.
+        ' "2500;0123" gives T = "2500" and R = "0123". A shorter reply makes Substring throw.
+        sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
+        sUrefRSensor1 = sUrefSensor1.Substring(5, 4)
         If sUrefSensor2 = "?" Then
             sUrefSensor2 = 2500 & ";0000"
-        Else
-            sUrefTSensor2 = sUrefSensor2.Substring(0, 4)
-            sUrefRSensor2 = sUrefSensor2.Substring(5, 4)
         End If
+        sUrefTSensor2 = sUrefSensor2.Substring(0, 4)
+        sUrefRSensor2 = sUrefSensor2.Substring(5, 4)
 
         ' With no reply, all five sensors are shown as off.
         If sSensorStatus = "?" Then
@@ -678,10 +678,9 @@ Line1:
             sUrefSensor1 = SendCommand(vbEsc & "yS1" & vbCr, numUrefTSensor1)
             If sUrefSensor1 = "?" Then
                 sUrefSensor1 = 2500 & ";0000"
-            Else
-                sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
-                sUrefRSensor1 = sUrefSensor1.Substring(5, 4)
             End If
+            sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
+            sUrefRSensor1 = sUrefSensor1.Substring(5, 4)
             numUrefTSensor1.Value = sUrefTSensor1
             txtRSensor1.Text = sUrefRSensor1
             ' Marks the sensor settings as not yet stored.

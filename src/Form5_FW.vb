@@ -34,16 +34,18 @@ Public Class Form5_FW
 
             Try
                 Dim client As System.Net.WebClient = New System.Net.WebClient()
-                client.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+                client.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
                 ' Versions-Historie laden
-                Dim reader_his As New StreamReader(client.OpenRead(s_server), System.Text.Encoding.UTF7)
+                Dim reader_his As New StreamReader(client.OpenRead(s_server), System.Text.Encoding.UTF8)
                 sVersionData = reader_his.ReadToEnd
+                reader_his.Close()
                 txtVersion.Text = sVersionData.Replace(vbLf, Environment.NewLine)
 
 
                 ' Info new Version laden und Dateinamen extrahieren
                 Dim reader As New StreamReader(client.OpenRead(s_serverNew))
                 sVersionData = reader.ReadToEnd
+                reader.Close()
                 Dim filecontent As String = Mid(sVersionData, 1, 16)
                 sNewFilename = Mid(sVersionData, 18, 15)
 
@@ -74,7 +76,7 @@ Public Class Form5_FW
         Dim s_server As String = "ftp://firmware.example/"
 
         Dim Request As System.Net.WebClient = New System.Net.WebClient()
-        Request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+        Request.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
 
         txtStatus.ForeColor = Color.Black
         txtStatus.Text = ""
@@ -102,7 +104,7 @@ Public Class Form5_FW
 
         Dim s_server As String = "ftp://firmware.example/"
         Dim Request As System.Net.WebClient = New System.Net.WebClient()
-        Request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+        Request.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
 
 
         Dim sCurrentUser As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Favorites)

@@ -23,7 +23,7 @@ Public Class Form6_SC
 
     Private Function Client() As System.Net.WebClient
         Client = New System.Net.WebClient()
-        Client.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+        Client.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUser, My.Settings.FtpPassword)
     End Function
 
     Private Sub Form6_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -32,11 +32,13 @@ Public Class Form6_SC
         labFilename.Text = ""
         cmdDownload.Enabled = False
         Try
-            Dim reader_his As New StreamReader(Client().OpenRead(S_SERVER & "Versionen.txt"), System.Text.Encoding.UTF7)
+            Dim reader_his As New StreamReader(Client().OpenRead(S_SERVER & "Versionen.txt"), System.Text.Encoding.UTF8)
             txtVersion.Text = reader_his.ReadToEnd.Replace(vbLf, Environment.NewLine)
+            reader_his.Close()
 
             Dim reader As New StreamReader(Client().OpenRead(S_SERVER & "VersionNew.txt"))
             sNewFilename = Mid(reader.ReadToEnd, 1, 19)
+            reader.Close()
             labFilename.Text = sNewFilename & ".exe"
             If sNewFilename = sActFilename Then
                 labInfo.Text = "ShieldControl is up to date"

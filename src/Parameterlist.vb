@@ -19,7 +19,7 @@ Module Parameterlist
     ''' </summary>
     Public Sub ParameterUpload()
         Dim client As New WebClient()
-        client.Credentials = New System.Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+        client.Credentials = New System.Net.NetworkCredential(My.Settings.FtpUploadUser, My.Settings.FtpUploadPassword)
         Form1.FolderBrowserDialog1.SelectedPath = My.Settings.dynPfad
 
         If Form1.FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then

@@ -3,7 +3,7 @@ Option Explicit On
 
 Namespace My
 
-    'The user settings (port, baud rate, protocol folder) and the application settings (passwords).
+    'The user settings (port, baud rate, protocol folder) and the application settings (passwords, FTP login).
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
 
@@ -81,6 +81,40 @@ Namespace My
         Public ReadOnly Property PasswordAdmin() As String
             Get
                 Return CType(Me("PasswordAdmin"), String)
+            End Get
+        End Property
+
+        'The FTP logins, of the update servers and of the protocol upload: their values stand in
+        'ShieldControl.exe.config (App.config) alone.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property FtpUser() As String
+            Get
+                Return CType(Me("FtpUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property FtpPassword() As String
+            Get
+                Return CType(Me("FtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property FtpUploadUser() As String
+            Get
+                Return CType(Me("FtpUploadUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property FtpUploadPassword() As String
+            Get
+                Return CType(Me("FtpUploadPassword"), String)
             End Get
         End Property
     End Class

@@ -11,6 +11,20 @@ Public Class UpdateTests
         Run(Sub()
                 Assert.Equal("new ShieldControl application available!", Main.labVersionsCheckSC.Text)
                 Assert.Equal("new version available", Main.labVersionsCheckFW.Text)
+
+                ' the login is the program's setting: with a password that the server refuses, no access
+                Dim password As String = ShieldControl.My.Settings.FtpPassword
+                ShieldControl.My.Settings("FtpPassword") = "refused"
+                Answered.Clear()
+                Try
+                    Main.FirmwareUpdateToolStripMenuItem.PerformClick()
+                    Assert.Equal("", Forms.Form5_FW.txtVersion.Text)
+                    Assert.Contains(Answered, Function(text) text.Contains("+++ No access to server +++"))
+                    Forms.Form5_FW.cmdExit.PerformClick()
+                Finally
+                    ShieldControl.My.Settings("FtpPassword") = password
+                End Try
+
                 Main.FirmwareUpdateToolStripMenuItem.PerformClick()
                 Dim window As Form5_FW = Forms.Form5_FW
                 Assert.Contains("V1.10", window.txtVersion.Text)
