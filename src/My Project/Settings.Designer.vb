@@ -3,7 +3,7 @@ Option Explicit On
 
 Namespace My
 
-    'The user settings (port, baud rate, protocol folder) and the application settings (passwords, FTP login).
+    'The user settings (port, baud rate, protocol folder) and the application settings (passwords, FTP logins).
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
 
