@@ -14,7 +14,7 @@ Module Comport
     ''' that shows the value is marked red.
     ''' </summary>
     Public Function SendCommand(ByVal sCommand As String, ByVal control As Control) As String
-        Dim sReply As String = SendCommand_1(sCommand)
+        Dim sReply As String = SendCommand(sCommand)
         If sReply = "?" Then control.ForeColor = Color.Red
         Return sReply
     End Function
@@ -22,7 +22,7 @@ Module Comport
     ''' <summary>
     ''' Sends a command and returns the reply up to CR; "?" when no reply comes (timeout, closed port).
     ''' </summary>
-    Public Function SendCommand_1(ByVal sCommand As String) As String
+    Public Function SendCommand(ByVal sCommand As String) As String
         Try
             Form1.SerialPort1.DiscardInBuffer()
             Form1.SerialPort1.Write(sCommand)

@@ -234,7 +234,7 @@ Partial Public Class Form1
             labDisplayLine1.Text = ""
             labDisplayStatus.Text = ""
 
-            labDisplayLine1.Text = SendCommand_1(Chr(27) & "y901" & Chr(13))
+            labDisplayLine1.Text = SendCommand(Chr(27) & "y901" & Chr(13))
             labDisplayStatus.Text = SendCommand(Chr(27) & "!f" & Chr(13), labDisplayStatus)
 
 
@@ -307,7 +307,7 @@ Partial Public Class Form1
 
     Private Sub cmdDisplayClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDisplayClear.Click
 
-        SendCommand_1(Chr(27) & "!c" & Chr(13))
+        SendCommand(Chr(27) & "!c" & Chr(13))
         ' Cleared at once so the old status is not shown while waiting for the device to clear its
         ' display.
         labDisplayStatus.Text = ""

@@ -63,7 +63,7 @@ Partial Public Class Form1
     ''' Stores the working values in the EEPROM; the device answers "+".
     ''' </summary>
     Public Function Speichern() As Boolean
-        If SendCommand_1(vbEsc & "S" & vbCr) = "+" Then Return True
+        If SendCommand(vbEsc & "S" & vbCr) = "+" Then Return True
         labMessage.ForeColor = Color.Red
         labMessage.Text = "+++ response is missing +++"
         Return False
@@ -318,7 +318,7 @@ Partial Public Class Form1
     ''' Sends a clear command, then reads the System page again.
     ''' </summary>
     Private Sub ClearAndRead(ByVal sCommand As String)
-        SendCommand_1(sCommand)
+        SendCommand(sCommand)
         boTasteRefresh = True
         menuSystem.PerformClick()
     End Sub

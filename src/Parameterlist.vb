@@ -40,8 +40,8 @@ Module Parameterlist
 
         ' The device nameplate reply becomes the file name, so it must be a valid Windows file
         ' name. System_ sends the same command again for the "Nameplate device" line.
-        sFilename = SendCommand_1(Chr(27) & "y8b" & vbCr)
-        sFirmware = SendCommand_1(Chr(27) & "!v" & vbCr)
+        sFilename = SendCommand(Chr(27) & "y8b" & vbCr)
+        sFirmware = SendCommand(Chr(27) & "!v" & vbCr)
 
         ' With _SHIELD_VERSION false, the file is headed "Unknown device protocol" and the upload
         ' at the end is refused.
@@ -114,16 +114,16 @@ Module Parameterlist
         WriteLine("Settings:")
         WriteLine("--------")
 
-        Dim sback As String = SendCommand_1(Chr(27) & "j" & Chr(13))
+        Dim sback As String = SendCommand(Chr(27) & "j" & Chr(13))
         WriteLine("Print speed: .............. " & sback)
 
-        sback = SendCommand_1(Chr(27) & "w" & Chr(13))
+        sback = SendCommand(Chr(27) & "w" & Chr(13))
         WriteLine("Print intensity: .......... " & sback)
 
-        sback = SendCommand_1(Chr(27) & "h" & Chr(13))
+        sback = SendCommand(Chr(27) & "h" & Chr(13))
         WriteLine("Transport speed: .......... " & sback)
 
-        sback = SendCommand_1(Chr(27) & "p" & Chr(13))
+        sback = SendCommand(Chr(27) & "p" & Chr(13))
         WriteLine("Print position: ........... " & sback)
 
     End Sub
@@ -136,7 +136,7 @@ Module Parameterlist
         WriteLine("Device:")
         WriteLine("------")
 
-        Dim sback As String = SendCommand_1(Chr(27) + "k100;" + vbCr)
+        Dim sback As String = SendCommand(Chr(27) + "k100;" + vbCr)
         ' Any reply other than "1", including an empty one, is reported as frontside. The two
         ' yes/no checks below follow the same rule.
         If sback = "1" Then
@@ -146,7 +146,7 @@ Module Parameterlist
         End If
 
         'key active?
-        sback = SendCommand_1(Chr(27) + "k001;" + vbCr)
+        sback = SendCommand(Chr(27) + "k001;" + vbCr)
         If sback = "1" Then
             WriteLine("Printing with key: ........ yes")
         Else
@@ -154,7 +154,7 @@ Module Parameterlist
         End If
 
         'transparente tags?
-        sback = SendCommand_1(Chr(27) + "k200;" + vbCr)
+        sback = SendCommand(Chr(27) + "k200;" + vbCr)
         If sback = "1" Then
             WriteLine("Transparent: .............. yes")
         Else
@@ -172,23 +172,23 @@ Module Parameterlist
         WriteLine("-----")
 
         'tof
-        Dim sback As String = SendCommand_1(Chr(27) & "y91" & Chr(13))
+        Dim sback As String = SendCommand(Chr(27) & "y91" & Chr(13))
         WriteLine("TOF position: ............. " & sback)
 
         'end pos
-        sback = SendCommand_1(Chr(27) & "y92" & Chr(13))
+        sback = SendCommand(Chr(27) & "y92" & Chr(13))
         WriteLine("End position: ............. " & sback)
 
         'U(Ref) Stepper FP, x + 220 mV
-        sback = SendCommand_1(Chr(27) & "y93" & Chr(13))
+        sback = SendCommand(Chr(27) & "y93" & Chr(13))
         WriteLine("U(Ref) Stepper FP: ........ " & sback)
 
         'U(Ref) Stepper HP, x + 220 mV
-        sback = SendCommand_1(Chr(27) & "y94" & Chr(13))
+        sback = SendCommand(Chr(27) & "y94" & Chr(13))
         WriteLine("U(Ref) Stepper HP: ........ " & sback)
 
         'U(Ref) DC-forward, x + 220 mV
-        sback = SendCommand_1(Chr(27) & "y95" & Chr(13))
+        sback = SendCommand(Chr(27) & "y95" & Chr(13))
         WriteLine("U(Ref) DC-forward: ........ " & sback)
 
     End Sub
@@ -202,11 +202,11 @@ Module Parameterlist
         WriteLine("-------")
 
         'sensor card input
-        Dim sback As String = SendCommand_1(Chr(27) & "yS1" & Chr(13))
+        Dim sback As String = SendCommand(Chr(27) & "yS1" & Chr(13))
         WriteLine("Sensor card input: ........ " & sback)
 
         'sensor card sync
-        sback = SendCommand_1(Chr(27) & "yS2" & Chr(13))
+        sback = SendCommand(Chr(27) & "yS2" & Chr(13))
         WriteLine("Sensor card sync: ......... " & sback)
 
     End Sub
@@ -220,7 +220,7 @@ Module Parameterlist
         WriteLine("------")
 
         'setup
-        Dim sback As String = SendCommand_1(Chr(27) & "y8s" & Chr(13))
+        Dim sback As String = SendCommand(Chr(27) & "y8s" & Chr(13))
         ' Only an exact "+" counts as okay. Anything else is reported as not available.
         If sback = "+" Then
             WriteLine("Setup: .................... okay")
@@ -229,7 +229,7 @@ Module Parameterlist
         End If
 
         'macro
-        sback = SendCommand_1(Chr(27) & "y8m" & Chr(13))
+        sback = SendCommand(Chr(27) & "y8m" & Chr(13))
         If sback = "+" Then
             WriteLine("Macro: .................... okay")
         Else
@@ -237,19 +237,19 @@ Module Parameterlist
         End If
 
         'nameplate board
-        sback = SendCommand_1(Chr(27) & "y8a" & Chr(13))
+        sback = SendCommand(Chr(27) & "y8a" & Chr(13))
         WriteLine("Nameplate board: .......... " & sback)
 
         'nameplate device
-        sback = SendCommand_1(Chr(27) & "y8b" & Chr(13))
+        sback = SendCommand(Chr(27) & "y8b" & Chr(13))
         WriteLine("Nameplate device: ......... " & sback)
 
         'Counter
-        sback = SendCommand_1(Chr(27) & "y74" & Chr(13))
+        sback = SendCommand(Chr(27) & "y74" & Chr(13))
         WriteLine("Counter: .................. " & sback)
 
         'RDK-Modul
-        sback = SendCommand_1(Chr(27) & "y5t" & Chr(13))
+        sback = SendCommand(Chr(27) & "y5t" & Chr(13))
         ' A reply other than "1" or "0" writes no RDK1 module line at all.
         If sback = "1" Then
             WriteLine("RDK1 module: .............. on")
@@ -258,15 +258,15 @@ Module Parameterlist
         End If
 
         'RDK-adress
-        sback = SendCommand_1(Chr(27) & "y5a" & Chr(13))
+        sback = SendCommand(Chr(27) & "y5a" & Chr(13))
         WriteLine("RDK1 address: ............. " & sback)
 
         'tag identification?
-        sback = SendCommand_1(Chr(27) & "y52" & Chr(13))
+        sback = SendCommand(Chr(27) & "y52" & Chr(13))
         WriteLine("Tag identification: ....... " & sback)
 
         'tag fault tolerance?
-        sback = SendCommand_1(Chr(27) & "y51" & Chr(13))
+        sback = SendCommand(Chr(27) & "y51" & Chr(13))
         WriteLine("Tag fault tolerance: ...... " & sback)
 
     End Sub

@@ -141,7 +141,7 @@ Friend Module Program
     ''' initial values with "!e".
     ''' </summary>
     Public Function Send(command As String) As String
-        Return Run(Function() SendCommand_1(Chr(27) & command & vbCr))
+        Return Run(Function() SendCommand(Chr(27) & command & vbCr))
     End Function
 
 End Module
