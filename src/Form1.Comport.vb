@@ -73,8 +73,8 @@ Partial Public Class Form1
             labMessage.ForeColor = Color.Red
             labMessage.Text = SerialPort1.PortName & ": invalid device"
             Application.DoEvents()
-            ' Blocks the UI thread for T_STEPPER_HP milliseconds before closing the port.
-            Thread.Sleep(T_STEPPER_HP)
+            ' Blocks the UI thread for two seconds before closing the port.
+            Thread.Sleep(2000)
             cmdDisconnect.PerformClick()
         Else
             ' enable menu items
@@ -279,9 +279,9 @@ Line1:
 
         ' check if there are no parameters
         If sPrintSpeed = "?" Then sPrintSpeed = PRINT_SPEED
-        If sPrintDensity = "?" Then sPrintDensity = 5
+        If sPrintDensity = "?" Then sPrintDensity = PRINT_DENSITY
         If sTransportSpeed = "?" Then sTransportSpeed = TRANSPORT_SPEED
-        If sPrintPosition = "?" Then sPrintPosition = 0
+        If sPrintPosition = "?" Then sPrintPosition = PRINT_POSITION
 
         ' set the parameter TextBoxes of the GUI
         cmbPrintSpeed.Text = sPrintSpeed
@@ -440,9 +440,9 @@ Line1:
     ''' </summary>
     Private Sub cmdDefPrintKey_Click(sender As Object, e As EventArgs) Handles cmdDefSettings.Click
         cmbPrintSpeed.Text = PRINT_SPEED
-        cmbPrintDensity.Text = 5
+        cmbPrintDensity.Text = PRINT_DENSITY
         cmbTransportSpeed.Text = TRANSPORT_SPEED
-        numPrintPosition.Value = 0
+        numPrintPosition.Value = PRINT_POSITION
         radEjectDirFrontside.Checked = True
         radPrintKeyNo.Checked = True
         radTransparentNo.Checked = True
@@ -490,11 +490,11 @@ Line1:
         sUrefAufwickler = SendCommand(vbEsc & "y95" & vbCr, numUrefAufwickler)
 
         ' set default values, if there are no parameters
-        If sTofPosition = "?" Then sTofPosition = 240
-        If sEndPosition = "?" Then sEndPosition = 240
-        If sUrefStepperFP = "?" Then sUrefStepperFP = 2500
+        If sTofPosition = "?" Then sTofPosition = TOF_POSITION
+        If sEndPosition = "?" Then sEndPosition = END_POSITION
+        If sUrefStepperFP = "?" Then sUrefStepperFP = T_STEPPER_FP
         If sUrefStepperHP = "?" Then sUrefStepperHP = T_STEPPER_HP
-        If sUrefAufwickler = "?" Then sUrefAufwickler = 2500
+        If sUrefAufwickler = "?" Then sUrefAufwickler = T_AUFWICKLER
 
         ' print the parameter
         Try
@@ -549,22 +549,22 @@ Line1:
         End If
     End Sub
     Private Sub cmdDefTofPosition_Click(sender As Object, e As EventArgs) Handles cmdDefTofPosition.Click
-        numTofPosition.Value = 240
+        numTofPosition.Value = TOF_POSITION
     End Sub
     Private Sub cmdDefEndPosition_Click(sender As Object, e As EventArgs) Handles cmdDefEndPosition.Click
-        numEndPosition.Value = 240
+        numEndPosition.Value = END_POSITION
     End Sub
     Private Sub cmdDefUrefStepperFP_Click(sender As Object, e As EventArgs) Handles cmdDefUrefStepperFP.Click
-        numUrefStepperFP.Value = 2500
+        numUrefStepperFP.Value = T_STEPPER_FP
     End Sub
     Private Sub cmdDefUrefStepperHP_Click(sender As Object, e As EventArgs) Handles cmdDefUrefStepperHP.Click
-        numUrefStepperHP.Value = 2000
+        numUrefStepperHP.Value = T_STEPPER_HP
     End Sub
     Private Sub cmdDefUrefAufwickler_Click(sender As Object, e As EventArgs) Handles cmdDefUrefAufwickler.Click
         ' Setup values reach the device as soon as they change but are stored in EEPROM only by
         ' this "S" command; the button stays enabled until then, and Disconnect warns while it is
         ' enabled.
-        numUrefAufwickler.Value = 2500
+        numUrefAufwickler.Value = T_AUFWICKLER
     End Sub
     Private Sub cmdSpeichernSetup_Click(sender As Object, e As EventArgs) Handles cmdSpeichernSetup.Click
         cmdSpeichernSetup.Text = "SPEICHERN"
@@ -634,14 +634,14 @@ Line1:
 
         ' A missing reply gives the default "2500;0000", which is split like a reply.
         If sUrefSensor1 = "?" Then
-            sUrefSensor1 = 2500 & ";0000"
+            sUrefSensor1 = T_SENSOR1 & ";0000"
         End If
         ' The reply is expected as four characters, a separator, then four characters, e.g.
         ' "2500;0123" gives T = "2500" and R = "0123". A shorter reply makes Substring throw.
         sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
         sUrefRSensor1 = sUrefSensor1.Substring(5, 4)
         If sUrefSensor2 = "?" Then
-            sUrefSensor2 = 2500 & ";0000"
+            sUrefSensor2 = T_SENSOR2 & ";0000"
         End If
         sUrefTSensor2 = sUrefSensor2.Substring(0, 4)
         sUrefRSensor2 = sUrefSensor2.Substring(5, 4)
@@ -677,7 +677,7 @@ Line1:
             ' differs from the entered value.
             sUrefSensor1 = SendCommand(vbEsc & "yS1" & vbCr, numUrefTSensor1)
             If sUrefSensor1 = "?" Then
-                sUrefSensor1 = 2500 & ";0000"
+                sUrefSensor1 = T_SENSOR1 & ";0000"
             End If
             sUrefTSensor1 = sUrefSensor1.Substring(0, 4)
             sUrefRSensor1 = sUrefSensor1.Substring(5, 4)

@@ -391,7 +391,7 @@ Partial Public Class Form1
             labMessage.Text = SerialPort1.PortName & ": invalid device"
             Application.DoEvents()
             ' Keeps the error visible for a moment before the disconnect.
-            Threading.Thread.Sleep(T_STEPPER_HP)
+            Threading.Thread.Sleep(2000)
             cmdDisconnect.PerformClick()
             Exit Sub
         End If
