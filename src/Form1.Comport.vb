@@ -13,7 +13,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub cmdConnect_Click(sender As Object, e As EventArgs) Handles cmdConnect.Click
         labMessage.Text = ""
-        _SHIELD_VERSION = (False)
+        _SHIELD_VERSION = False
 
         Try
             SerialPort1.PortName = cmbCOM.Text
@@ -135,7 +135,6 @@ Partial Public Class Form1
                 If sFilename <> My.Forms.Form6_SC.sActFilename Then
                     labVersionsCheckSC.ForeColor = Color.Red
                     labVersionsCheckSC.Text = "new ShieldControl application available!"
-                Else
                 End If
             Catch ex As Exception
             End Try
@@ -175,8 +174,8 @@ Partial Public Class Form1
     Private Sub cmdDisconnect_Click(sender As Object, e As EventArgs) Handles cmdDisconnect.Click
         ' check if data are stored in EEPROM
         If cmdSpeichernSetup.Enabled = True Then
-            Dim result4 As MsgBoxResult = MsgBox("Data were not stored in EEPROM!", MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation, "Info")
-            Select Case result4
+            Dim result As MsgBoxResult = MsgBox("Data were not stored in EEPROM!", MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation, "Info")
+            Select Case result
                 Case = MsgBoxResult.Cancel
                 Case Else
                     GoTo Line1
@@ -312,7 +311,6 @@ Line1:
             ' leaves the value unsaved.
             If SendCommand(vbEsc & "j" & cmbPrintSpeed.Text & vbCr, cmbPrintSpeed) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -321,7 +319,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "w" & cmbPrintDensity.Text & vbCr, cmbPrintDensity) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -330,7 +327,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "h" & cmbTransportSpeed.Text & vbCr, cmbTransportSpeed) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -339,7 +335,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "p" & CStr(numPrintPosition.Value) & vbCr, numPrintPosition) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -348,7 +343,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "k100;" & "0" & vbCr, radEjectDirFrontside) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -357,7 +351,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "k100;" & "1" & vbCr, radEjectDirBackside) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -366,7 +359,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "k001;" & "0" & vbCr, radPrintKeyNo) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -375,7 +367,6 @@ Line1:
         If noEvent = False Then
             If SendCommand(vbEsc & "k001;" & "1" & vbCr, radPrintKeyYes) = "" Then
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -385,7 +376,6 @@ Line1:
             If SendCommand(vbEsc & "k200;" & "0" & vbCr, radTransparentNo) = "" Then
                 panEjectDirection.Enabled = True
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -400,7 +390,6 @@ Line1:
                 radEjectDirBackside.Checked = True
                 panEjectDirection.Enabled = False
                 Speichern()
-            Else
             End If
             cmdExit.Focus()
         End If
@@ -438,7 +427,7 @@ Line1:
     ''' noEvent is False here, so each control whose value actually changes fires its handler, which
     ''' sends the default to the device. Controls already at the default send nothing.
     ''' </summary>
-    Private Sub cmdDefPrintKey_Click(sender As Object, e As EventArgs) Handles cmdDefSettings.Click
+    Private Sub cmdDefSettings_Click(sender As Object, e As EventArgs) Handles cmdDefSettings.Click
         cmbPrintSpeed.Text = PRINT_SPEED
         cmbPrintDensity.Text = PRINT_DENSITY
         cmbTransportSpeed.Text = TRANSPORT_SPEED
@@ -561,12 +550,12 @@ Line1:
         numUrefStepperHP.Value = T_STEPPER_HP
     End Sub
     Private Sub cmdDefUrefAufwickler_Click(sender As Object, e As EventArgs) Handles cmdDefUrefAufwickler.Click
-        ' Setup values reach the device as soon as they change but are stored in EEPROM only by
-        ' this "S" command; the button stays enabled until then, and Disconnect warns while it is
-        ' enabled.
         numUrefAufwickler.Value = T_AUFWICKLER
     End Sub
     Private Sub cmdSpeichernSetup_Click(sender As Object, e As EventArgs) Handles cmdSpeichernSetup.Click
+        ' Setup values reach the device as soon as they change but are stored in EEPROM only by
+        ' this "S" command; the button stays enabled until then, and Disconnect warns while it is
+        ' enabled.
         cmdSpeichernSetup.Text = "SPEICHERN"
         cmdSpeichernSetup.ForeColor = Color.Blue
         ' Old bytes are discarded first so that a late reply to an earlier command is not read as

@@ -125,7 +125,7 @@ Partial Public Class Form1
 
         If SerialPort1.IsOpen Then
             ' reset SC
-            SerialPort1.Write(chr(27) & "#*" & Chr(13))
+            SerialPort1.Write(Chr(27) & "#*" & Chr(13))
             ' close interface
             SerialPort1.Close()
         End If
@@ -155,7 +155,7 @@ Partial Public Class Form1
         ' second time.
         If SerialPort1.IsOpen Then
             ' reset SC
-            SerialPort1.Write(chr(27) & "#*" & Chr(13))
+            SerialPort1.Write(Chr(27) & "#*" & Chr(13))
             ' close interface
             SerialPort1.Close()
 
@@ -167,7 +167,7 @@ Partial Public Class Form1
     Private Sub cmdRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRefresh.Click
 
         ' This flag makes the menu handler run again even when its page is already selected. It is
-        ' checked and cleared in menuConnection_Click.
+        ' checked and cleared in the menu handlers.
         boTasteRefresh = True
 
         Select Case sMenuPosition
@@ -200,7 +200,7 @@ Partial Public Class Form1
     Private Sub cmdReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReset.Click
 
         ' Reset SC
-        SerialPort1.Write(chr(27) & "!!" & Chr(13))
+        SerialPort1.Write(Chr(27) & "!!" & Chr(13))
         ' Gives the device time to reset before the reply line is read.
         Threading.Thread.Sleep(500)
 

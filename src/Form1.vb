@@ -16,10 +16,6 @@ Partial Public Class Form1
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents numUrefStepperHP As System.Windows.Forms.NumericUpDown
-    ''' <summary>
-    ''' END_POSITION 240 must also lie inside this control's Minimum..Maximum or assigning it
-    ''' throws.
-    ''' </summary>
     Friend WithEvents numEndPosition As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label32 As System.Windows.Forms.Label
     Friend WithEvents Label33 As System.Windows.Forms.Label
@@ -27,10 +23,6 @@ Partial Public Class Form1
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Panel8 As System.Windows.Forms.Panel
     Friend WithEvents Label23 As System.Windows.Forms.Label
-    ''' <summary>
-    ''' The same range rule applies here: TOF_POSITION 240 is only accepted if the Maximum of this
-    ''' control is at least 240.
-    ''' </summary>
     Friend WithEvents numTofPosition As System.Windows.Forms.NumericUpDown
     Friend WithEvents cmdDefUrefAufwickler As System.Windows.Forms.Button
     Friend WithEvents cmdDefUrefStepperHP As System.Windows.Forms.Button
@@ -82,9 +74,6 @@ Partial Public Class Form1
     Friend WithEvents chkMakro As System.Windows.Forms.CheckBox
     Friend WithEvents chkStpCtr As System.Windows.Forms.CheckBox
     Friend WithEvents panTransparent As System.Windows.Forms.Panel
-    ''' <summary>
-    ''' The transparent yes/no pair likewise stays exclusive only while both share a parent.
-    ''' </summary>
     Friend WithEvents radTransparentNo As System.Windows.Forms.RadioButton
     Friend WithEvents radTransparentYes As System.Windows.Forms.RadioButton
     Friend WithEvents Label46 As System.Windows.Forms.Label
@@ -123,10 +112,6 @@ Partial Public Class Form1
     Public boPasswordService As Boolean
     Public boConnected As Boolean
     Public _SHIELD_VERSION As Boolean
-    ''' <summary>
-    ''' Declared as the untyped Array, so its elements come back as Object and any use of them is
-    ''' late bound.
-    ''' </summary>
     Dim myPort As Array
     Dim boError As Boolean
     Dim boTasteRefresh As Boolean
@@ -150,9 +135,6 @@ Partial Public Class Form1
     Dim sEjectDirection As String
     'Printkey "no"
     Dim sPrintKey As String
-    ''' <summary>
-    ''' Unlike the fields above, these four have no default comment and no matching constant below.
-    ''' </summary>
     Dim sTransparent As String
     Dim sTKoff As String
     Dim sSkip As String
@@ -164,16 +146,9 @@ Partial Public Class Form1
     Dim sUrefStepperHP As String
     Dim sUrefAufwickler As String
     Dim sUrefSensor1 As String
-    ''' <summary>
-    ''' Held as Decimal, the type NumericUpDown.Value uses, while the neighbouring Uref fields are
-    ''' Strings; each starts at 0 until assigned.
-    ''' </summary>
     Dim sUrefTSensor1 As Decimal
     Dim sUrefRSensor1 As Decimal
     Dim sUrefSensor2 As String
-    ''' <summary>
-    ''' Same Decimal type as the sensor 1 pair, so both sensors can be handled alike.
-    ''' </summary>
     Dim sUrefTSensor2 As Decimal
     Dim sUrefRSensor2 As Decimal
     Dim sSensorStatus As String
@@ -187,33 +162,16 @@ Partial Public Class Form1
     Const PRINT_DENSITY As Integer = 5
     Const TRANSPORT_SPEED As Integer = 75
     Const PRINT_POSITION As Integer = 0
-    ''' <summary>
-    ''' The String defaults are compared as exact text, so "Normal", "Frontside" and "no" must match
-    ''' the spelling and case the matching String fields hold, as the comments above those fields
-    ''' give them.
-    ''' </summary>
     Const OPERATION_MODE As String = "Normal"
     Const EJECT_DIRECTION As String = "Frontside"
     Const PRINT_KEY As String = "no"
-    ''' <summary>
-    ''' TOF_POSITION and END_POSITION are separate constants even though both are 240, so either can
-    ''' change without affecting the other.
-    ''' </summary>
     Const TOF_POSITION As Integer = 240
     Const END_POSITION As Integer = 240
-    ''' <summary>
-    ''' The three motor values and the two sensor values below are separate constants even where
-    ''' they share 2500, so each can be changed on its own.
-    ''' </summary>
     Const T_STEPPER_FP As Integer = 2500
     Const T_STEPPER_HP As Integer = 2000
     Const T_AUFWICKLER As Integer = 2500
     Const T_SENSOR1 As Integer = 2500
     Const T_SENSOR2 As Integer = 2500
-    ''' <summary>
-    ''' Integer constants; whichever control displays them must accept these values, e.g. 7800 needs
-    ''' a Maximum of at least 7800 on a NumericUpDown.
-    ''' </summary>
     Const RFID_FEHLERTOLERANZ As Integer = 1
     Const RFID_TAG_KENNUNG As Integer = 7800
 

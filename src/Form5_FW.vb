@@ -214,7 +214,7 @@ Public Class Form5_FW
             Select Case (WaitNextChar())
                 Case XON
                     wait_for_xon = True
-                    SendLineToBootloader(array(row).ToString)
+                    SendLineToBootloader(array(row))
                 Case XOFF
                     wait_for_xon = False
                 Case LINE_COMPLETE_CHAR
@@ -228,7 +228,7 @@ Public Class Form5_FW
 
 
                     If wait_for_xon = True Then
-                        SendLineToBootloader(array(row).ToString)
+                        SendLineToBootloader(array(row))
                     End If
 
                 Case CS_ERROR_CHAR
@@ -299,7 +299,7 @@ Public Class Form5_FW
 
         Try
             ReadByte = CByte(Form1.SerialPort1.ReadByte)
-            Return (ReadByte)
+            Return ReadByte
         Catch ex As Exception
             Return TIMEOUT_CHAR
         End Try

@@ -52,7 +52,7 @@ Module Parameterlist
             ' Opens without append, so this creates or overwrites the file with the header lines.
             ' A bad folder or file name fails here and aborts the run before any section is
             ' written.
-            Using writer As New StreamWriter(sPath & Convert.ToString(Chr(92) & sFilename & ".txt"))
+            Using writer As New StreamWriter(sPath & "\" & sFilename & ".txt")
                 For Each i As String In chIO
                     writer.WriteLine(i)
                 Next
@@ -82,7 +82,7 @@ Module Parameterlist
             If Form1._SHIELD_VERSION Then
                 ' Only SHIELD devices are uploaded. The local file has already been fully written
                 ' at this point, so it stays on disk even when the upload fails or is refused.
-                client.UploadFile("ftp://device-vendor.example/winControl/ShieldControl/SHIELD/TestProtocol/" & Chr(92) & sFilename & ".txt", sPath & "\" & sFilename & ".txt")
+                client.UploadFile("ftp://device-vendor.example/winControl/ShieldControl/SHIELD/TestProtocol/\" & sFilename & ".txt", sPath & "\" & sFilename & ".txt")
                 MessageBox.Show("Test protocol successfully created", "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("+++ invalid Device +++", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -102,7 +102,7 @@ Module Parameterlist
     Public Sub WriteLine(sNextLine As String)
         ' Append mode reopens the file for every single line. Exceptions are not caught here, so a
         ' file error during a section goes straight to the caller.
-        Using writer As New StreamWriter(sPath & Convert.ToString(Chr(92) & sFilename & ".txt"), True)
+        Using writer As New StreamWriter(sPath & "\" & sFilename & ".txt", True)
             writer.WriteLine(sNextLine)
         End Using
     End Sub
